@@ -1,0 +1,59 @@
+-- The database of the Infectious Diseases page (SQLite). start.sh makes App_Data/emr.db from this file.
+CREATE TABLE INFECTIOUS_DISEASE (
+    DS_CODE INTEGER PRIMARY KEY,
+    DS_DESC TEXT NOT NULL,
+    DS_TYPE TEXT NOT NULL -- CN: contagious notifiable, VL: voluntary notifiable
+);
+CREATE TABLE PATIENT (
+    PTC_PTNO TEXT PRIMARY KEY,
+    PTC_TITLE TEXT,
+    PTC_PTNAME TEXT,
+    PTD_DOB DATETIME,
+    PTC_SEX TEXT,
+    PTC_MOBILE TEXT,
+    PTC_EMAIL TEXT,
+    PTC_LOADD1 TEXT,
+    PTC_LOADD2 TEXT,
+    PTC_LOADD3 TEXT,
+    PTC_LOADD4 TEXT,
+    PTC_NATIONALITY TEXT
+);
+CREATE TABLE VISIT (
+    VSC_SLNO_UNIQ TEXT PRIMARY KEY,
+    VSC_SLNO TEXT NOT NULL,
+    PTC_PTNO TEXT NOT NULL,
+    DOC_CODE TEXT NOT NULL
+);
+CREATE TABLE IP_ADMISSION (
+    IPC_IPNO TEXT PRIMARY KEY,
+    PTC_PTNO TEXT NOT NULL,
+    IPD_DISCHARGEDATE DATETIME
+);
+CREATE TABLE PAT_INFECTIOUS_DISEASE (
+    PTC_SLNO INTEGER PRIMARY KEY AUTOINCREMENT,
+    PTC_PTNO TEXT NOT NULL,
+    DS_CODE INTEGER NOT NULL,
+    DS_TYPE TEXT,
+    VSC_SLNO TEXT,
+    VSC_SLNO_UNIQ TEXT,
+    IPC_IPNO TEXT,
+    DOC_CODE TEXT,
+    PTD_STARTDATE DATETIME,
+    PTD_RELEASEDATE DATETIME,
+    REMARKS TEXT,
+    USC_USCODE TEXT,
+    HOC_HOCODE TEXT,
+    PTC_RELEASEUSCODE TEXT
+);
+
+INSERT INTO INFECTIOUS_DISEASE VALUES
+    (1, 'Cholera', 'CN'), (2, 'Diphtheria', 'CN'), (3, 'Measles', 'CN'), (4, 'Plague', 'CN'), (5, 'Tuberculosis', 'CN'),
+    (6, 'Chickenpox', 'VL'), (7, 'Hepatitis B', 'VL'), (8, 'Influenza', 'VL'), (9, 'Mumps', 'VL');
+
+-- SAMPLE DATA, not real patients: P0002 lacks some details, IP0002 is discharged.
+INSERT INTO PATIENT VALUES
+    ('P0001', 'Mr', 'John Sample', '1980-06-15', 'M', '0500000001', 'john.sample@example.com',
+     '12 Sample Street', 'Flat 3', 'Sample Town', '00000', 'Testland'),
+    ('P0002', 'Ms', 'Jane Sample', NULL, 'F', '0500000002', NULL, 'Sample Road', NULL, NULL, NULL, NULL);
+INSERT INTO VISIT VALUES ('V2026-0001', '1', 'P0001', 'D01');
+INSERT INTO IP_ADMISSION VALUES ('IP0001', 'P0001', NULL), ('IP0002', 'P0002', '2026-11-30 10:00:00');
