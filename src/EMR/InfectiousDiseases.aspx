@@ -16,6 +16,17 @@
         var serverTime = '<%= Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", System.Globalization.CultureInfo.InvariantCulture) %>';
         var patientNo = '<%= Request("Pt_No") %>';
     </script>
+    <script src="../node_modules/jquery/dist/jquery.min.js" type="text/javascript"></script>
+    <script src="../node_modules/jquery-mousewheel/jquery.mousewheel.min.js" type="text/javascript"></script>
+    <script src="../node_modules/php-date-formatter/js/php-date-formatter.min.js" type="text/javascript"></script>
+    <script src="../node_modules/jquery-datetimepicker/build/jquery.datetimepicker.min.js" type="text/javascript"></script>
+    <script src="InfectiousDiseases.js" type="text/javascript"></script>
+    <style type="text/css">
+        .checkedRow { background-color: #fff3cd; }
+        .msgWarning { color: #8a6d00; }
+        .msgError { color: #b00020; }
+        .msgInfo { color: #00603d; }
+    </style>
 </head>
 <body>
     <form id="form1" runat="server">
@@ -129,6 +140,7 @@
                                  <asp:Repeater ID="rptItemSelection" runat="server">
                                     <HeaderTemplate>
                                          <label style="font-size: medium"></label> o search
+                                         <table width="100%"><tbody>
                                     </HeaderTemplate>
                                     <ItemTemplate>
                                   
