@@ -6,14 +6,10 @@ function ShowError(type, message) {
     $('#divErrorMessage').attr('class', 'msg' + type).text(type + ': ' + message).show();
 }
 
-function rowOf(element) {
-    return $(element).closest('tr');
-}
-
 // A ticked disease's row stands out and shows its start date and remarks; an end date shows where there is one.
 function highLightCheckedItems() {
     $('input[id*=chkDesc]').each(function () {
-        var row = rowOf(this);
+        var row = $(this).closest('tr');
         row.toggleClass('checkedRow', this.checked);
         if (this.checked) {
             row.find('input[id*=txtFromDate], input[id*=txtRemarks]').show();
@@ -32,7 +28,7 @@ $(document).on('change', '.rdoDiscType', function () {
 });
 
 $(document).on('change', 'input[id*=chkDesc]', function () {
-    var row = rowOf(this);
+    var row = $(this).closest('tr');
     var saved = row.find('input[id*=hdnsaved]').val() === '1';
     var fromDate = row.find('input[id*=txtFromDate]');
     var toDate = row.find('input[id*=txtTodate]');
