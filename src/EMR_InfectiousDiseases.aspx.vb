@@ -154,7 +154,6 @@ Partial Class EMR_InfectiousDiseases
             End If
             If CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Checked = True Then
                 isValid = True
-                Exit For
             End If
         Next
         If dt.Rows.Count = 0 And Not isValid Then

@@ -72,6 +72,11 @@ Public Class InfectiousDiseasesPageTests
         Assert.Null(Browser.Attr(browser.Input(measles & "chkDesc"), "checked"))
         Assert.Equal("05/12/2026 08:00:00 AM", Browser.Attr(browser.Input(measles & "txtTodate"), "value"))
         Assert.NotNull(Browser.Attr(browser.Input(measles & "txtRemarks"), "disabled"))
+
+        Dim other As New Browser
+        other.Open("Login.aspx?UserCode=U02&HoCode=H01&ReturnUrl=" & Uri.EscapeDataString("/" & PagePath))
+        other.Post(other.Fields(), "btSave")
+        Assert.Equal("U01", Browser.Query("SELECT PTC_RELEASEUSCODE FROM PAT_INFECTIOUS_DISEASE WHERE DS_CODE = 3").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -88,8 +93,9 @@ Public Class InfectiousDiseasesPageTests
 
         browser.Open(P2Path)
         fields = browser.Fields()
-        Tick(browser, fields, 1, "02/12/2026 09:30:00 AM", "")
-        fields(browser.Row(1) & "txtTodate") = "01/12/2026 09:30:00 AM"
+        Tick(browser, fields, 1, "01/12/2026 09:30:00 AM", "")
+        Tick(browser, fields, 2, "02/12/2026 09:30:00 AM", "")
+        fields(browser.Row(2) & "txtTodate") = "01/12/2026 09:30:00 AM"
         browser.Post(fields, "btSave")
         Assert.Contains("End date must be greater than Start date", browser.Html)
 

@@ -48,7 +48,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                         Else
                             Dim released As Boolean = disease.PtdReleseDate <> Nothing
                             DataAccess.Execute(transaction, "UPDATE PAT_INFECTIOUS_DISEASE SET REMARKS = @Remarks," &
-                                " PTD_RELEASEDATE = COALESCE(@ReleaseDate, PTD_RELEASEDATE), PTC_RELEASEUSCODE = COALESCE(@ReleaseUser, PTC_RELEASEUSCODE)" &
+                                " PTD_RELEASEDATE = COALESCE(@ReleaseDate, PTD_RELEASEDATE), PTC_RELEASEUSCODE = COALESCE(PTC_RELEASEUSCODE, @ReleaseUser)" &
                                 " WHERE PTC_SLNO = @PtcSlno AND PTC_PTNO = @PtNo",
                                 "@Remarks", remarks, "@ReleaseDate", If(released, CObj(disease.PtdReleseDate), Nothing),
                                 "@ReleaseUser", If(released, disease.PtcReleseUsCode, Nothing), "@PtcSlno", disease.Ptc_SlNo, "@PtNo", ptNo)
