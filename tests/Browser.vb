@@ -10,9 +10,9 @@ Public Class Browser
     Public Property Url As Uri
     Public Property Html As String
 
-    Public Shared Function SignedIn(ByVal path As String) As Browser
+    Public Shared Function SignedIn(ByVal path As String, Optional ByVal userCode As String = "U01") As Browser
         Dim browser As New Browser
-        browser.Open("Login.aspx?UserCode=U01&HoCode=H01&ReturnUrl=" & Uri.EscapeDataString("/" & path))
+        browser.Open("Login.aspx?UserCode=" & userCode & "&HoCode=H01&ReturnUrl=" & Uri.EscapeDataString("/" & path))
         Return browser
     End Function
 

@@ -73,8 +73,7 @@ Public Class InfectiousDiseasesPageTests
         Assert.Equal("05/12/2026 08:00:00 AM", Browser.Attr(browser.Input(measles & "txtTodate"), "value"))
         Assert.NotNull(Browser.Attr(browser.Input(measles & "txtRemarks"), "disabled"))
 
-        Dim other As New Browser
-        other.Open("Login.aspx?UserCode=U02&HoCode=H01&ReturnUrl=" & Uri.EscapeDataString("/" & PagePath))
+        Dim other As Browser = Browser.SignedIn(PagePath, "U02")
         other.Post(other.Fields(), "btSave")
         Assert.Equal("U01", Browser.Query("SELECT PTC_RELEASEUSCODE FROM PAT_INFECTIOUS_DISEASE WHERE DS_CODE = 3").Rows(0)(0))
     End Sub
