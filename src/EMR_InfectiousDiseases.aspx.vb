@@ -75,22 +75,22 @@ Partial Class EMR_InfectiousDiseases
                 If Not IsDBNull(dtPatient.Rows(0).Item("PTC_LOADD4")) Then
                     divLbl_Address.InnerHtml = divLbl_Address.InnerHtml + " " & HttpUtility.HtmlEncode(Convert.ToString(dtPatient.Rows(0).Item("PTC_LOADD4")))
                 End If
-                Dim HISGetSex As String
+                Dim gender As String
                 Select Case dtPatient.Rows(0).Item("PTC_SEX")
                     Case "M"
-                        HISGetSex = "Male"
+                        gender = "Male"
                     Case "F"
-                        HISGetSex = "Female"
+                        gender = "Female"
                     Case "T"
-                        HISGetSex = "Transgender"
+                        gender = "Transgender"
                     Case "O"
-                        HISGetSex = "Other"
+                        gender = "Other"
                     Case Else
-                        HISGetSex = "Other"
+                        gender = "Other"
                 End Select
                 If Not IsDBNull(dtPatient.Rows(0).Item("PTAGE")) Then
                     divLbl_AgeGndr.InnerHtml = HttpUtility.HtmlEncode(Convert.ToString(dtPatient.Rows(0)("PTAGE")))
-                    divLbl_AgeGndr.InnerHtml = divLbl_AgeGndr.InnerHtml & "/" & HISGetSex
+                    divLbl_AgeGndr.InnerHtml = divLbl_AgeGndr.InnerHtml & "/" & gender
                 End If
                 If Not IsDBNull(dtPatient.Rows(0).Item("PTD_DOB")) Then
                     divLbl_DOB.InnerHtml = HttpUtility.HtmlEncode(Convert.ToString(objGenFun.GetDateString(dtPatient.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy")))
@@ -108,7 +108,7 @@ Partial Class EMR_InfectiousDiseases
         End If
     End Sub
 
-    Public Sub CheckPaitnetNoSource()
+    Public Sub CheckPatientNoSource()
         Dim str As String = ""
         Dim objVisit As New VisitBLL
         Dim visit As New VisitDto
@@ -169,7 +169,7 @@ Partial Class EMR_InfectiousDiseases
         Dim objGen As New GenFunction
         Dim fromDate As DateTime
         Dim toDate As DateTime
-        Dim prevTodate As String = ""
+        Dim prevRemarks As String = ""
         Dim existingPtcSlno As String = ""
         Dim alDisease As New List(Of InfectiousDiseasesDto)
         Dim objDisease As InfectiousDiseasesDto
@@ -202,10 +202,10 @@ Partial Class EMR_InfectiousDiseases
                             objDisease.DsCode = CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value
                             objDisease.DsType = objInfectious.GetDiseaseList("", objDisease.DsCode).Rows(0).Item("DisType")
                             objDisease.DoCode = hdnDoCode.Value
-                            objDisease.PtdReleseDate = toDate
+                            objDisease.PtdReleaseDate = toDate
                             objDisease.UserCode = Session("UserCode").ToString.Trim()
                             objDisease.MultiHospitalCode = Session("HoCode").ToString.Trim()
-                            objDisease.PtcReleseUsCode = Session("UserCode").ToString.Trim()
+                            objDisease.PtcReleaseUsCode = Session("UserCode").ToString.Trim()
                             objDisease.InfectStat = False
                             objDisease.DiseaseRemarks = CType(rptItemSelection.Items(i).FindControl("txtRemarks"), HtmlInputText).Value.Replace("'", "''")
                             objDisease.Ptc_SlNo = CType(rptItemSelection.Items(i).FindControl("hdnPtcSlno"), HtmlInputHidden).Value
@@ -217,12 +217,12 @@ Partial Class EMR_InfectiousDiseases
             Dim unTickFound As Boolean = False
             For Each ds As DataRow In dt.Rows
                 For i = 0 To rptItemSelection.Items.Count - 1
-                    prevTodate = ""
+                    prevRemarks = ""
                     toDate = Nothing
                     If ds("DsCode") = CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value And CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Checked = False Then
                         objGen.ConvertToDate(CType(rptItemSelection.Items(i).FindControl("txtFromDate"), HtmlInputText).Value, fromDate, "dd/MM/yyyy hh:mm:ss tt")
                         objGen.ConvertToDate(CType(rptItemSelection.Items(i).FindControl("txtTodate"), HtmlInputText).Value, toDate, "dd/MM/yyyy hh:mm:ss tt")
-                        prevTodate = CType(rptItemSelection.Items(i).FindControl("txtRemarks"), HtmlInputText).Value
+                        prevRemarks = CType(rptItemSelection.Items(i).FindControl("txtRemarks"), HtmlInputText).Value
                         existingPtcSlno = CType(rptItemSelection.Items(i).FindControl("hdnPtcSlno"), HtmlInputHidden).Value
                         unTickFound = True
                         Exit For
@@ -237,12 +237,12 @@ Partial Class EMR_InfectiousDiseases
                     objDisease.DsCode = ds("DsCode")
                     objDisease.DsType = objInfectious.GetDiseaseList("", objDisease.DsCode).Rows(0).Item("DisType")
                     objDisease.DoCode = hdnDoCode.Value
-                    objDisease.PtdReleseDate = toDate
+                    objDisease.PtdReleaseDate = toDate
                     objDisease.UserCode = Session("UserCode").ToString.Trim()
                     objDisease.MultiHospitalCode = Session("HoCode").ToString.Trim()
-                    objDisease.PtcReleseUsCode = Session("UserCode").ToString.Trim()
+                    objDisease.PtcReleaseUsCode = Session("UserCode").ToString.Trim()
                     objDisease.InfectStat = False
-                    objDisease.DiseaseRemarks = prevTodate.Replace("'", "''")
+                    objDisease.DiseaseRemarks = prevRemarks.Replace("'", "''")
                     objDisease.Ptc_SlNo = existingPtcSlno
                     alDisease.Add(objDisease)
                     unTickFound = False
@@ -284,7 +284,7 @@ Partial Class EMR_InfectiousDiseases
                     CloseButton.Disabled = True
                 End If
             End If
-            CheckPaitnetNoSource()
+            CheckPatientNoSource()
             GetDiseaseList()
             rdoAllD.Checked = True
             If Not IsNothing(Request.QueryString("Lab")) Then

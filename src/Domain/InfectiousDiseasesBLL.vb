@@ -46,12 +46,12 @@ Namespace Cylaza.Mediware.CAS.Domain
                                 "@StartDate", disease.PtdStartDate, "@Remarks", remarks, "@UserCode", disease.UserCode,
                                 "@HoCode", disease.MultiHospitalCode)
                         Else
-                            Dim released As Boolean = disease.PtdReleseDate <> Nothing
+                            Dim released As Boolean = disease.PtdReleaseDate <> Nothing
                             DataAccess.Execute(transaction, "UPDATE PAT_INFECTIOUS_DISEASE SET REMARKS = @Remarks," &
                                 " PTD_RELEASEDATE = COALESCE(@ReleaseDate, PTD_RELEASEDATE), PTC_RELEASEUSCODE = COALESCE(PTC_RELEASEUSCODE, @ReleaseUser)" &
                                 " WHERE PTC_SLNO = @PtcSlno AND PTC_PTNO = @PtNo",
-                                "@Remarks", remarks, "@ReleaseDate", If(released, CObj(disease.PtdReleseDate), Nothing),
-                                "@ReleaseUser", If(released, disease.PtcReleseUsCode, Nothing), "@PtcSlno", disease.Ptc_SlNo, "@PtNo", ptNo)
+                                "@Remarks", remarks, "@ReleaseDate", If(released, CObj(disease.PtdReleaseDate), Nothing),
+                                "@ReleaseUser", If(released, disease.PtcReleaseUsCode, Nothing), "@PtcSlno", disease.Ptc_SlNo, "@PtNo", ptNo)
                         End If
                     Next
                     transaction.Commit()

@@ -9,10 +9,10 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Property DsType As String
         Public Property DoCode As String
         Public Property PtdStartDate As DateTime
-        Public Property PtdReleseDate As DateTime
+        Public Property PtdReleaseDate As DateTime
         Public Property UserCode As String
         Public Property MultiHospitalCode As String
-        Public Property PtcReleseUsCode As String
+        Public Property PtcReleaseUsCode As String
         Public Property DiseaseRemarks As String
         Public Property InfectStat As Boolean
         Public Property Ptc_SlNo As String
