@@ -25,8 +25,8 @@ Partial Class EMR_InfectiousDiseases
             chkDt.Clear()
             chkDt.Reset()
             chkDt = objInfectious.GetPatInfectiousDiseaseList(hdnPatId.Value, "", "Y")
-            If chkDt.Select("DsCode=" & (CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value), "").Count > 0 Then
-                chkDt = chkDt.Select("DsCode=" & (CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value), "").CopyToDataTable()
+            If chkDt.Select("DsCode=" & CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value, "").Count > 0 Then
+                chkDt = chkDt.Select("DsCode=" & CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value, "").CopyToDataTable()
                 If Not IsDBNull(chkDt.Rows(0)("PtdReleaseDate")) Then
                     CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Checked = False
                 Else
@@ -93,7 +93,7 @@ Partial Class EMR_InfectiousDiseases
                     divLbl_AgeGndr.InnerHtml = divLbl_AgeGndr.InnerHtml & "/" & gender
                 End If
                 If Not IsDBNull(dtPatient.Rows(0).Item("PTD_DOB")) Then
-                    divLbl_DOB.InnerHtml = HttpUtility.HtmlEncode(Convert.ToString(objGenFun.GetDateString(dtPatient.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy")))
+                    divLbl_DOB.InnerHtml = HttpUtility.HtmlEncode(objGenFun.GetDateString(dtPatient.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy"))
                 End If
                 If Not IsDBNull(dtPatient.Rows(0).Item("PTC_EMAIL")) Then
                     divLbl_Email.InnerHtml = HttpUtility.HtmlEncode(Convert.ToString(dtPatient.Rows(0).Item("PTC_EMAIL")))
@@ -113,15 +113,15 @@ Partial Class EMR_InfectiousDiseases
         Dim objVisit As New VisitBLL
         Dim visit As New VisitDto
         If Not IsNothing(Request.QueryString("Pt_No")) Then
-            str = Request.QueryString("Pt_No").ToString.Trim()
+            str = Request.QueryString("Pt_No").Trim()
             hdnPatId.Value = str
         End If
         If Not IsNothing(Request.QueryString("DoCode")) Then
-            hdnDoCode.Value = Request.QueryString("DoCode").ToString.Trim()
+            hdnDoCode.Value = Request.QueryString("DoCode").Trim()
         End If
         If Not IsNothing(Request.QueryString("VisitNo")) And Not IsNothing(Request.QueryString("DoCode")) Then
             hdnVisitSlno.Value = Request.QueryString("VisitNo")
-            visit = objVisit.GetVisit(hdnVisitSlno.Value.ToString.Trim(), hdnPatId.Value.ToString.Trim(), Request.QueryString("DoCode"), "")
+            visit = objVisit.GetVisit(hdnVisitSlno.Value.Trim(), hdnPatId.Value.Trim(), Request.QueryString("DoCode"), "")
             hdnVisitUniqSlno.Value = visit.VisitSlNoUnique
         End If
         If Not IsNothing(Request.QueryString("IpNo")) Then
@@ -140,7 +140,7 @@ Partial Class EMR_InfectiousDiseases
         Dim fromDate As DateTime
         Dim toDate As DateTime
 
-        dt = objInfectious.GetPatInfectiousDiseaseList(hdnPatId.Value.ToString.Trim(), "", "Y")
+        dt = objInfectious.GetPatInfectiousDiseaseList(hdnPatId.Value.Trim(), "", "Y")
         For i = 0 To rptItemSelection.Items.Count - 1
             If CType(rptItemSelection.Items(i).FindControl("txtTodate"), HtmlInputText).Value <> "" Then
                 objGen.ConvertToDate(CType(rptItemSelection.Items(i).FindControl("txtFromDate"), HtmlInputText).Value, fromDate, "dd/MM/yyyy hh:mm:ss tt")
@@ -174,7 +174,7 @@ Partial Class EMR_InfectiousDiseases
         Dim alDisease As New List(Of InfectiousDiseasesDto)
         Dim objDisease As InfectiousDiseasesDto
         Try
-            dt = objInfectious.GetPatInfectiousDiseaseList(hdnPatId.Value.ToString.Trim(), "", "Y")
+            dt = objInfectious.GetPatInfectiousDiseaseList(hdnPatId.Value.Trim(), "", "Y")
             For i = 0 To rptItemSelection.Items.Count - 1
                 If CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Checked = True Then
                     If dt.Select("DsCode=" & CType(rptItemSelection.Items(i).FindControl("chkDesc"), HtmlInputCheckBox).Value, "").Count = 0 Then
